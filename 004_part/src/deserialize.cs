@@ -22,7 +22,6 @@
         // Elements in this namespace are checked against person.xsd, read relative to the working
         // directory.
         vreader.Schemas.Add("urn:example-org:person", "person.xsd");
-        vreader.XmlResolver = null;
 
         // Declare an object variable of the type to be deserialized.
         Person p;

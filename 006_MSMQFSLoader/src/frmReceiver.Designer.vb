@@ -26,6 +26,7 @@ Partial Public Class frmReceiver
     Friend WithEvents lblProcessingFileName As System.Windows.Forms.Label
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Dim configurationAppSettings As System.Configuration.AppSettingsReader = New System.Configuration.AppSettingsReader()
         Me.lblStatus = New System.Windows.Forms.Label()
         Me.lblProcessingFileName = New System.Windows.Forms.Label()
         Me.flsyswtchrXML = New System.IO.FileSystemWatcher()
@@ -59,7 +60,7 @@ Partial Public Class frmReceiver
         '
         Me.flsyswtchrXML.EnableRaisingEvents = True
         Me.flsyswtchrXML.Filter = "Products.xml"
-        Me.flsyswtchrXML.Path = "c:\xml"
+        Me.flsyswtchrXML.Path = CType(configurationAppSettings.GetValue("flsyswtchrXML.Path", GetType(System.String)), String)
         Me.flsyswtchrXML.SynchronizingObject = Me
         '
         'lblProcessMessage
