@@ -29,14 +29,15 @@ Public Class MessageQueue
     Public Sub Send(ByVal obj As Object)
         Dim msg As Message = TryCast(obj, Message)
         If msg Is Nothing Then msg = New Message With {.Body = obj}
-        Dim temp As String = IO.Path.Combine(Folder(), Guid.NewGuid().ToString() & ".tmp")
+        Dim queueFolder As String = Folder()
+        Dim temp As String = IO.Path.Combine(queueFolder, Guid.NewGuid().ToString() & ".tmp")
         msg.ToXml().Save(temp)
         ' Files are named by the time they were sent, so name order is arrival order.
         Dim stamp As Long = DateTime.UtcNow.Ticks
-        Do While File.Exists(IO.Path.Combine(Folder(), stamp.ToString("D19") & ".msg"))
+        Do While File.Exists(IO.Path.Combine(queueFolder, stamp.ToString("D19") & ".msg"))
             stamp += 1
         Loop
-        File.Move(temp, IO.Path.Combine(Folder(), stamp.ToString("D19") & ".msg"))
+        File.Move(temp, IO.Path.Combine(queueFolder, stamp.ToString("D19") & ".msg"))
     End Sub
 
     ''' <summary>Takes the oldest message off the queue, waiting with no time-out until one comes.</summary>
