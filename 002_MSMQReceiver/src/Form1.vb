@@ -17,17 +17,23 @@ Public Class Form1
     End Sub
 
     Private Sub Timer1_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer1.Elapsed
-        ' Stop the timer first: ProcessProductsQueue loops forever, so this handler runs only
-        ' once, about 2000 ms after the form opens, on the UI thread via SynchronizingObject.
+        ' Runs on the UI thread via SynchronizingObject. The timer stops while ProcessProductsQueue
+        ' empties the queue, and looks again 2000 ms later, unless the form was closed meanwhile.
         Timer1.Enabled = False
         ProcessProductsQueue()
+        Timer1.Enabled = Not IsDisposed
     End Sub
 
     Public Sub ProcessProductsQueue()
         Dim msgWaiting As System.Messaging.Message
         Do
-            ' Receive removes the message and waits with no timeout until one arrives.
-            msgWaiting = msmqProductsIn.Receive
+            ' Receive removes the message; with none waiting it throws IOTimeout at once, which
+            ' ends the loop and leaves the form free.
+            Try
+                msgWaiting = msmqProductsIn.Receive(TimeSpan.Zero)
+            Catch ex As System.Messaging.MessageQueueException When ex.MessageQueueErrorCode = System.Messaging.MessageQueueErrorCode.IOTimeout
+                Exit Do
+            End Try
             ' Set the formatter before reading Body, or the body cannot be deserialized as
             ' clsProduct.
             msgWaiting.Formatter = New System.Messaging.XmlMessageFormatter(New Type() {GetType(Products.clsProduct)})

@@ -1,7 +1,7 @@
-' Stand-in for the MessageQueue of System.Messaging (MSMQ, a Windows service). A queue is a folder
-' of this machine, named after the queue name at the end of Path, under the temp folder's
-' MessageQueues; each message is a file there, so programs started apart share the queue. The
-' host named in Path is never contacted.
+' Stand-in for the MessageQueue and MessageQueueException of System.Messaging (MSMQ, a Windows
+' service). A queue is a folder of this machine, named after the queue name at the end of Path,
+' under the temp folder's MessageQueues; each message is a file there, so programs started apart
+' share the queue. The host named in Path is never contacted.
 Imports System.IO
 Imports System.Xml.Linq
 
@@ -40,8 +40,12 @@ Public Class MessageQueue
         File.Move(temp, IO.Path.Combine(queueFolder, stamp.ToString("D19") & ".msg"))
     End Sub
 
-    ''' <summary>Takes the oldest message off the queue, waiting with no time-out until one comes.</summary>
-    Public Function Receive() As Message
+    ''' <summary>
+    ''' Takes the oldest message off the queue, waiting at most timeout until one comes; past that
+    ''' it throws a MessageQueueException with the code IOTimeout.
+    ''' </summary>
+    Public Function Receive(ByVal timeout As TimeSpan) As Message
+        Dim waited As Stopwatch = Stopwatch.StartNew()
         Do
             Dim files As String() = Waiting()
             If files.Length > 0 Then
@@ -49,6 +53,7 @@ Public Class MessageQueue
                 File.Delete(files(0))
                 Return msg
             End If
+            If waited.Elapsed >= timeout Then Throw New MessageQueueException(MessageQueueErrorCode.IOTimeout)
             Threading.Thread.Sleep(100)
         Loop
     End Function
@@ -64,3 +69,18 @@ Public Delegate Sub ReceiveCompletedEventHandler(ByVal sender As Object, ByVal e
 Public Class ReceiveCompletedEventArgs
     Inherits EventArgs
 End Class
+
+Public Class MessageQueueException
+    Inherits Exception
+
+    Public Sub New(ByVal code As MessageQueueErrorCode)
+        MyBase.New("The queue operation failed: " & code.ToString() & ".")
+        MessageQueueErrorCode = code
+    End Sub
+
+    Public ReadOnly Property MessageQueueErrorCode As MessageQueueErrorCode
+End Class
+
+Public Enum MessageQueueErrorCode
+    IOTimeout
+End Enum

@@ -10,7 +10,7 @@ Public MustInherit Class QueueTest
 
     Protected Sub New()
         For Each waiting As Message In queue.GetAllMessages()
-            queue.Receive()
+            queue.Receive(TimeSpan.Zero)
         Next
     End Sub
 

@@ -16,10 +16,13 @@ Public Class ReceiverTests
         Dim ui As Thread = Nothing
         Dim form As MSMQReceiver.Form1 = Show(Function() New MSMQReceiver.Form1(), ui)
         WaitFor(Function() form.lblProductsProcessed.Text = "2")
-        ' ProcessProductsQueue never returns: it now waits for the next message.
-        ui.Abort()
-        Assert.Equal("2", form.lblProductsProcessed.Text)
-        Assert.Equal(Lines, form.txtOutput.Text)
+        ' With the queue empty the form is free: it takes a product sent later, and closes.
+        queue.Send(New Products.clsProduct With {.ProductID = "3", .ProductName = "Aniseed Syrup", .UnitPrice = "10"})
+        WaitFor(Function() form.lblProductsProcessed.Text = "3")
+        form.BeginInvoke(New Action(AddressOf form.Close))
+        Assert.True(ui.Join(10000))
+        Assert.Equal("3", form.lblProductsProcessed.Text)
+        Assert.Equal(Lines & "3" & vbTab & "Aniseed Syrup" & vbTab & "10" & vbCrLf, form.txtOutput.Text)
         Assert.Empty(queue.GetAllMessages())
     End Sub
 
