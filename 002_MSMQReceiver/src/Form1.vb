@@ -76,7 +76,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub msmqProductsIn1_ReceiveCompleted(ByVal sender As Object, ByVal e As System.Messaging.ReceiveCompletedEventArgs) Handles msmqProductsIn.ReceiveCompleted
+    Private Sub msmqProductsIn_ReceiveCompleted(ByVal sender As Object, ByVal e As System.Messaging.ReceiveCompletedEventArgs) Handles msmqProductsIn.ReceiveCompleted
 
     End Sub
 End Class

@@ -73,7 +73,7 @@ Partial Public Class frmReceiver
         End Try
     End Sub
 
-    Private Sub frmQer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmReceiver_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
