@@ -52,24 +52,24 @@ Partial Public Class frmReceiver
 
 
         Dim Mess As New System.Messaging.Message
-        Dim clsProduct As New Products.clsProduct
+        Dim Product As New Products.clsProduct
 
         Try
-            clsProduct.ProductID = ProductID
-            clsProduct.ProductName = ProductName
-            clsProduct.UnitsInStock = UnitsInStock
-            clsProduct.UnitsOnOrder = UnitsOnOrder
-            clsProduct.UnitPrice = UnitPrice
+            Product.ProductID = ProductID
+            Product.ProductName = ProductName
+            Product.UnitsInStock = UnitsInStock
+            Product.UnitsOnOrder = UnitsOnOrder
+            Product.UnitPrice = UnitPrice
 
             Mess.Priority = MessagePriority.Lowest
-            Mess.Body = clsProduct
+            Mess.Body = Product
             Mess.Label = "ID= " & ProductID
             msmqProducts.Send(Mess)
 
         Catch ex As Exception
             lblStatus.Text = "Error occured in ProcessProduct -- " & ex.Message
         Finally
-            clsProduct = Nothing
+            Product = Nothing
         End Try
     End Sub
 
