@@ -40,7 +40,6 @@ Public Class Form1
             Dim Product As Products.clsProduct
             Product = CType(msgWaiting.Body, Products.clsProduct)
             iTotal = iTotal + 1
-            lblProductsProcessed.Text = CStr(iTotal)
             With txtOutput
                 .Text = .Text & Product.ProductID & vbTab & _
                                 Product.ProductName & vbTab & _
